@@ -68,7 +68,7 @@ Public Class clsXML
         End Try
     End Sub
 
-    Default Public Property Value(ByVal Key As String) As String
+    Default Public Property Item(ByVal Key As String) As String
         Get
             'This is the retrieve value function
             Dim DV As New DataView(_ds.Tables(0))

@@ -363,6 +363,21 @@ Public Class frmPic
 
    End Sub
 
+   Private Sub picCam_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picCam.MouseDown
+      m_PanPoint = e.Location
+   End Sub
+
+   ''' <summary>
+   ''' Lists the devices named in Equipment.lst, then the "From file..." entry.
+   ''' </summary>
+   Private Sub LoadDeviceList()
+      cboDevices.Items.Clear()
+      For Each row As DataRow In dsCam.GetDataTable.Rows
+         cboDevices.Items.Add(row("key"))
+      Next
+      cboDevices.Items.Add("From file...")
+   End Sub
+
    Private Sub cboCameraZoom_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboCameraZoom.SelectedIndexChanged
       gCameraZoom = cboCameraZoom.Text
       m_ZoomMax = Val(gCameraZoom)
