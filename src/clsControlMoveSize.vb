@@ -300,7 +300,7 @@ Public Class clsControlMoveSize
 		'Binds to MouseDown event
 		dragging = True
 		'put the control on the topmost level if necessary
-		If m_control.Parent.GetType().ToString <> "System.Windows.Forms.Form" Then
+		If Not TypeOf m_control.Parent Is Form Then
 			' Lifting the control onto its form lets it be dragged outside the bounds of its
 			' former container.
 			Dim mForm As Form
