@@ -21,6 +21,8 @@ Public Class frmPic
    Dim imgTemp As PictureBox
 
    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+      ' Closing before disposing ends the modal loop cleanly, so the main window is enabled again.
+      Me.Close()
       Me.Dispose()
    End Sub
 
@@ -261,6 +263,7 @@ Public Class frmPic
 
    Private Sub btnAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccept.Click
       CropImage()
+      Me.Close()
       Me.Dispose()
    End Sub
 

@@ -29,8 +29,9 @@ Module modMain
         Try
 
             gAppPath = Application.StartupPath
-            ' A trailing backslash lets later code join file names directly onto gAppPath.
-            If Not gAppPath.EndsWith("\") Then gAppPath += "\"
+            ' A trailing separator lets later code join file names directly onto gAppPath; the
+            ' system's own keeps those names good for the picture files read and written natively.
+            If Not gAppPath.EndsWith(Path.DirectorySeparatorChar) Then gAppPath += Path.DirectorySeparatorChar
             LoadXMLConfig()
             gLayout2Open = myConfig("Layout")
             If gCurrLayout <> "" Then

@@ -57,9 +57,11 @@ Public Class WebcamAPI
 
     ''' <summary>The driver's settings window: here, brightness.</summary>
     Public Sub WCSetting()
-        Using dlg As New Form With {.Text = "Webcam settings", .Width = 300, .Height = 120, .FormBorderStyle = FormBorderStyle.FixedDialog}
+        Using dlg As New Form With {.Text = "Webcam settings", .Width = 300, .Height = 110, .FormBorderStyle = FormBorderStyle.FixedDialog}
             Dim bar As New TrackBar With {.Minimum = 0, .Maximum = 255, .Value = m_Brightness, .Dock = DockStyle.Top, .TickFrequency = 32}
-            dlg.Controls.Add(bar)
+            Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Dock = DockStyle.Bottom}
+            dlg.Controls.AddRange({bar, ok})
+            dlg.AcceptButton = ok
             dlg.ShowDialog()
             m_Brightness = bar.Value
         End Using
