@@ -38,7 +38,7 @@ Public Class clsXML
         _ds = New DataSet
     End Sub
 
-    Public Sub LoadXML(ByVal Name As String, Optional ByVal OpenExisting As Boolean = False)
+    Public Sub LoadXML(ByVal Name As String, Optional ByVal OpenExisting As Boolean = True)
         Try
             _MeName = Name
             InitializeDataset()

@@ -27,8 +27,8 @@ Public Class frmOpen
         'Grab all layouts in the Layout folder
         For Each strFile In Directory.GetFiles(strLayoutPath, "*.layout")
 
-            ' Keeps only the file name after the last backslash.
-            strLayout = strFile.Substring(strFile.LastIndexOf("\"c) + 1)
+            ' Keeps only the file name after the last separator.
+            strLayout = Path.GetFileName(strFile)
 
             lstLayout.Items.Add(strLayout.Replace(".layout", ""))
 

@@ -54,11 +54,11 @@ Module modLayout
 
         Try
             g_xmlLayout = New clsXML
-            Dim sPath As String = gAppPath & "layouts\" & gCurrLayout & ".layout"
+            Dim sPath As String = gAppPath & "Layouts\" & gCurrLayout & ".layout"
             ' Creates the layouts folder on first save. Any earlier file of the same name is
             ' deleted before it is written again.
-            If Not Directory.Exists(gAppPath & "layouts\") Then Directory.CreateDirectory(gAppPath & "layouts\")
-            If Directory.Exists(gAppPath & "layouts\") Then
+            If Not Directory.Exists(gAppPath & "Layouts\") Then Directory.CreateDirectory(gAppPath & "Layouts\")
+            If Directory.Exists(gAppPath & "Layouts\") Then
                 If File.Exists(sPath) Then IO.File.Delete(sPath)
             End If
             g_xmlLayout.XMLPath = sPath
@@ -255,7 +255,7 @@ Module modLayout
                                         AddImage(strTemp(0) & "." & strTemp(1) & "." & strTemp(2))
                                     Case "Cami"
                                         AddCam(strTemp(0) & "." & strTemp(1) & "." & strTemp(2))
-                                        X += 5
+                                        X += 2
 
                                 End Select
                             End If
@@ -272,7 +272,7 @@ Module modLayout
     Public Sub SaveAsLayout(ByVal LayoutName As String)
         Try
             ' Answering No leaves the current layout and name unchanged.
-            If My.Computer.FileSystem.FileExists(gAppPath & LayoutName & ".layout") Then
+            If My.Computer.FileSystem.FileExists(gAppPath & "Layouts\" & LayoutName & ".layout") Then
                 Dim retval2 As Integer
                 retval2 = MessageBox.Show("File: " & LayoutName + vbCrLf + "Do you want to replace?", "Warning", MessageBoxButtons.YesNo)
                 If retval2 = DialogResult.No Then Exit Sub
