@@ -28,7 +28,9 @@ Public Class frmMain
 
     Public arFields() As String
 
-    Private Sub frmMain_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    ' Runs on closing rather than on Disposed: by then the default instance that SaveXMLConfig
+    ' reads may already count as disposed and be made anew.
+    Private Sub frmMain_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosed
         Try
             SaveXMLConfig()
             StopListening()
@@ -230,7 +232,7 @@ Public Class frmMain
     End Sub
 
     Private Sub tsmenuQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmenuQuit.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub tsmenuShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmenuShow.Click
@@ -319,7 +321,12 @@ Public Class frmMain
 
             Dim LocalEndPoint As New IPEndPoint(ipAdd, gPort)
             TCPListener = New TcpListener(LocalEndPoint)
-
+            ' The thread started on load ends when listening stops; a stopped thread cannot start
+            ' again, so a new one accepts from here on.
+            If ServerThread.ThreadState = Threading.ThreadState.Stopped Then
+                ServerThread = New Thread(AddressOf CheckMessages)
+                ServerThread.Start()
+            End If
 
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -68,8 +68,11 @@ Module modPrint
 
             PrintDoc1 = New PrintDocument
             PrintDoc1.DocumentName = "PrintCard"
-            PrintDoc1.PrinterSettings.PrinterName = frmMain.IDPrinter
-            If PrintDoc1.PrinterSettings.IsValid Then
+            ' Only an installed name is set: Mono throws on any other instead of leaving the
+            ' settings invalid.
+            Dim bInstalled As Boolean = Printing.PrinterSettings.InstalledPrinters.Cast(Of String).Contains(frmMain.IDPrinter)
+            If bInstalled Then PrintDoc1.PrinterSettings.PrinterName = frmMain.IDPrinter
+            If bInstalled AndAlso PrintDoc1.PrinterSettings.IsValid Then
                 bDuplexed = Not bFaceOnly
                 ' Every job starts on the front; PrintPage switches to the back itself.
                 m_strFace = "Front"

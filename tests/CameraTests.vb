@@ -1,0 +1,43 @@
+Public Class CameraTests
+    <Fact>
+    Sub CameraPhotoFillsTheSlotWithTheVisiblePartOnAcceptOnly()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   AddCam()
+                   Dim slot As PictureBox = gFormFront.Controls("Cami0")
+                   gFocusObject = "Cami0"
+                   Dim devices As String() = Nothing
+                   Dim shownSize, zoomedSize As Size
+                   Dim panned As Point
+                   WhenShown("frmPic", Sub(f)
+                                           Dim dialog As frmPic = f
+                                           devices = dialog.cboDevices.Items.Cast(Of String).ToArray()
+                                           dialog.cboDevices.SelectedItem = "Stand-in Camera"
+                                           dialog.btnPreview.PerformClick()
+                                           shownSize = dialog.picCam.Size
+                                           dialog.btnZoomOut.PerformClick()
+                                           zoomedSize = dialog.picCam.Size
+                                           Dim press As New MouseEventArgs(MouseButtons.Left, 1, 50, 50, 0)
+                                           Dim drag As New MouseEventArgs(MouseButtons.Left, 0, 30, 40, 0)
+                                           Dim before As Point = dialog.pnlImage.AutoScrollPosition
+                                           GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dialog.picCam, {press})
+                                           GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dialog.picCam, {drag})
+                                           panned = dialog.pnlImage.AutoScrollPosition - New Size(before)
+                                           dialog.btnAccept.PerformClick()
+                                       End Sub)
+                   main.cmdCamProp.PerformClick()
+
+                   Assert.Equal({"Stand-in Camera", "Stand-in Webcam", "From file..."}, devices)
+                   Assert.Equal(New Size(1280, 960), shownSize)
+                   Assert.True(zoomedSize.Width < shownSize.Width)
+                   Assert.Equal(New Point(-20, -10), panned)
+                   Assert.NotNull(slot.Image)
+                   Dim photo As Image = slot.Image
+
+                   WhenShown("frmPic", Sub(f) CType(f, frmPic).btnCancel.PerformClick())
+                   main.cmdCamProp.PerformClick()
+                   Assert.Same(photo, slot.Image)
+                   Assert.True(main.Enabled)
+               End Sub)
+    End Sub
+End Class

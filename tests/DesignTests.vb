@@ -1,0 +1,278 @@
+Imports System.Reflection
+
+Public Class DesignTests
+    ''' <summary>Raises a mouse or click event on a control as the window system would.</summary>
+    Private Shared Sub Raise(ByVal target As Control, ByVal handler As String, Optional ByVal x As Integer = 0, Optional ByVal y As Integer = 0)
+        Dim args As EventArgs = If(handler = "OnClick", EventArgs.Empty, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+        GetType(Control).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {args})
+    End Sub
+
+    Private Shared Function Handles8(ByVal face As Form) As List(Of Label)
+        Return face.Controls.OfType(Of Label).Where(Function(l) l.Name = "").ToList()
+    End Function
+
+    <Fact>
+    Sub NewLayoutTakesTheNameTypedOverTheHint()
+        UI.Run(Sub()
+                   Dim main As frmMain = Start()
+                   Dim hintColour As Color
+                   WhenShown("frmInput", Sub(f)
+                                             Dim input As frmInput = f
+                                             hintColour = input.txtInput.ForeColor
+                                             input.txtInput.Text &= "Card"
+                                             input.btnOK.PerformClick()
+                                         End Sub)
+                   main.cmdNew.PerformClick()
+
+                   Assert.Equal(Color.Gray, hintColour)
+                   Assert.Contains("(Card)", main.Text)
+                   Assert.Equal("Front", gFormFront.Text)
+                   Assert.Equal({"pnlFace"}, gFormFront.Controls.Cast(Of Control).Select(Function(c) c.Name))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub NameDialogGivesNothingForTheHintOrClose()
+        UI.Run(Sub()
+                   Start()
+                   WhenShown("frmInput", Sub(f) CType(f, frmInput).btnOK.PerformClick())
+                   Assert.Equal("", GetInput("Enter new layout name..."))
+
+                   WhenShown("frmInput", Sub(f)
+                                             Dim input As frmInput = f
+                                             input.txtInput.Text = "Typed"
+                                             input.btnClose.PerformClick()
+                                         End Sub)
+                   Assert.Equal("", GetInput("Enter new layout name..."))
+
+                   WhenShown("frmInput", Sub(f)
+                                             Dim input As frmInput = f
+                                             input.txtInput.Text = " Typed "
+                                             Dim enter As New KeyPressEventArgs(ChrW(13))
+                                             GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(input.txtInput, {enter})
+                                         End Sub)
+                   Assert.Equal("Typed", GetInput("Enter new layout name..."))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub BackPageIsAddedBesideTheFrontAndDeleted()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   main.cmdNewPage.PerformClick()
+                   Assert.True(main.BackFace)
+                   Assert.Equal("Back", gFormBack.Text)
+                   Assert.Equal(gFormFront.Width + 46, gFormBack.Left)
+
+                   main.cmdDeletePage.PerformClick()
+                   Assert.False(main.BackFace)
+                   Assert.True(gFormBack.IsDisposed)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub ToolbarAddsElementsToTheFocusedFaceOnly()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   CreateBackFace()
+                   gFocusFace = ""
+                   main.btnAddText.PerformClick()
+                   Assert.Equal(0, gFormFront.objCount)
+
+                   gFocusFace = "Front"
+                   main.btnAddText.PerformClick()
+                   main.btnAddImage.PerformClick()
+                   main.btnAddCamera.PerformClick()
+                   gFocusFace = "Back"
+                   main.btnAddText.PerformClick()
+
+                   Assert.Equal({"Text1", "Image1", "Cami2"}, gFormFront.Controls.Cast(Of Control).Select(Function(c) c.Name).Where(Function(n) n <> "pnlFace"))
+                   Assert.True(gFormBack.Controls.ContainsKey("Text1"))
+                   Assert.Equal("Text1", gFormFront.Controls("Text1").Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub ElementIsSelectedMovedResizedAndDeselected()
+        UI.Run(Sub()
+                   StartWithLayout("Card")
+                   AddText()
+                   Dim text As Control = gFormFront.Controls("Text1")
+                   text.SetBounds(50, 40, 100, 30)
+
+                   Raise(text, "OnMouseDown", 5, 5)
+                   Raise(text, "OnClick")
+                   Assert.Equal("Text1", gFocusObject)
+                   Assert.Equal(8, Handles8(gFormFront).Count)
+                   Assert.True(Handles8(gFormFront).All(Function(h) h.Visible))
+
+                   Raise(text, "OnMouseDown", 5, 5)
+                   Raise(text, "OnMouseMove", 15, 25)
+                   Raise(text, "OnMouseUp", 15, 25)
+                   Assert.Equal(New Point(60, 60), text.Location)
+
+                   Dim bottomRight As Label = Handles8(gFormFront).First(Function(h) h.TabIndex = 4)
+                   Raise(bottomRight, "OnMouseDown")
+                   Raise(bottomRight, "OnMouseMove", 30, 10)
+                   Assert.Equal(New Size(130, 40), text.Size)
+                   Raise(bottomRight, "OnMouseMove", -500, -500)
+                   Raise(bottomRight, "OnMouseUp")
+                   Assert.Equal(New Size(20, 20), text.Size)
+
+                   Dim topLeft As Label = Handles8(gFormFront).First(Function(h) h.TabIndex = 0)
+                   Raise(topLeft, "OnMouseDown")
+                   Raise(topLeft, "OnMouseMove", 500, 500)
+                   Raise(topLeft, "OnMouseUp")
+                   Assert.Equal(New Rectangle(60, 60, 20, 20), text.Bounds)
+
+                   Raise(gFormFront.pnlFace, "OnClick")
+                   Assert.Equal("", gFocusObject)
+                   Assert.False(Handles8(gFormFront).Any(Function(h) h.Visible))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub SelectedElementIsBroughtToFrontAndDeleted()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   AddText()
+                   AddText()
+                   gFocusObject = "Text1"
+                   main.cmdBringToFront.PerformClick()
+                   Assert.Equal(0, gFormFront.Controls.GetChildIndex(gFormFront.Controls("Text1")))
+
+                   gFocusObject = "Text2"
+                   main.cmdDelete.PerformClick()
+                   Assert.False(gFormFront.Controls.ContainsKey("Text2"))
+                   Assert.Equal("", gFocusObject)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub TextPropertiesApplyFieldsFontColoursAndAlignmentOrCancel()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   AddText()
+                   Dim label As Label = gFormFront.Controls("Text1")
+                   gFocusObject = "Text1"
+                   Dim bold As New Font("DejaVu Sans", 14, FontStyle.Bold)
+                   WhenShown("frmTextProp", Sub(f)
+                                                Dim dialog As frmTextProp = f
+                                                Assert.Equal("Text1", dialog.txtSample.Text)
+                                                Assert.Equal("Center", dialog.cboTextAlign.Text)
+                                                dialog.txtSample.SelectionStart = 4
+                                                dialog.cboFields1.SelectedItem = "Field2"
+                                                dialog.btnAddFT1.PerformClick()
+                                                dialog.cboTextAlign.SelectedItem = "Right"
+                                                dialog.txtSample.Font = bold
+                                                dialog.UcColor1.BackColor = Color.Red
+                                                dialog.UcColor2.BackColor = Color.Yellow
+                                                dialog.btnApply.PerformClick()
+                                            End Sub)
+                   main.cmdTextProp.PerformClick()
+
+                   Assert.Equal("Text[Field2]1", label.Tag)
+                   Assert.Equal(ContentAlignment.MiddleRight, label.TextAlign)
+                   Assert.Equal(Color.Red, label.ForeColor)
+                   Assert.Equal(Color.Yellow, label.BackColor)
+                   Assert.Equal(bold, label.Font)
+
+                   WhenShown("frmTextProp", Sub(f)
+                                                Dim dialog As frmTextProp = f
+                                                dialog.txtSample.Text = "Changed"
+                                                dialog.UcColor2.BackColor = Color.Blue
+                                                dialog.btnClose.PerformClick()
+                                            End Sub)
+                   main.cmdTextProp.PerformClick()
+                   Assert.Equal("Text[Field2]1", label.Tag)
+                   Assert.Equal(Color.Yellow, label.BackColor)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub ImagePropertiesSetAndClearThePictureOnApplyOnly()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   AddImage()
+                   Dim element As PictureBox = gFormFront.Controls("Image0")
+                   gFocusObject = "Image0"
+                   Dim picture As New Bitmap(40, 20)
+                   WhenShown("frmImageProp", Sub(f)
+                                                 CType(f, frmImageProp).PictureBox1.Image = picture
+                                                 CType(f, frmImageProp).btnApply.PerformClick()
+                                             End Sub)
+                   main.cmdImageProp.PerformClick()
+                   Assert.Same(picture, element.Image)
+
+                   WhenShown("frmImageProp", Sub(f)
+                                                 CType(f, frmImageProp).btnImageClear.PerformClick()
+                                                 CType(f, frmImageProp).btnClose.PerformClick()
+                                             End Sub)
+                   main.cmdImageProp.PerformClick()
+                   Assert.Same(picture, element.Image)
+
+                   WhenShown("frmImageProp", Sub(f)
+                                                 CType(f, frmImageProp).btnImageClear.PerformClick()
+                                                 CType(f, frmImageProp).btnApply.PerformClick()
+                                             End Sub)
+                   main.cmdImageProp.PerformClick()
+                   Assert.Null(element.Image)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub FacePropertiesTurnTheFaceAndSetItsBackground()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   CreateBackFace()
+                   Dim background As New Bitmap(30, 50)
+                   WhenShown("frmFaceProp", Sub(f)
+                                                Dim dialog As frmFaceProp = f
+                                                Assert.Equal("Landscape", dialog.cboOrientation.Text)
+                                                dialog.cboOrientation.SelectedItem = "Portrait"
+                                                dialog.PictureBox1.Image = background
+                                                dialog.btnApply.PerformClick()
+                                            End Sub)
+                   main.cmdFaceProp.PerformClick()
+
+                   Assert.Equal("Portrait", gFormFront.Tag)
+                   Assert.Equal(New Size(225, 375), gFormFront.Size)
+                   Assert.Same(background, gFormFront.BackgroundImage)
+                   Assert.Equal(225 + 46, gFormBack.Left)
+
+                   WhenShown("frmFaceProp", Sub(f)
+                                                CType(f, frmFaceProp).btnImageClear.PerformClick()
+                                                CType(f, frmFaceProp).btnApply.PerformClick()
+                                            End Sub)
+                   main.cmdFaceProp.PerformClick()
+                   Assert.Null(gFormFront.BackgroundImage)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub MagneticTracksTakeFieldsAtTheCaretOnApplyOnly()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   WhenShown("frmMagProp", Sub(f)
+                                               Dim dialog As frmMagProp = f
+                                               dialog.rtTrack1.Text = "AB"
+                                               dialog.rtTrack1.SelectionStart = 1
+                                               dialog.cboFields1.SelectedItem = "Field3"
+                                               dialog.btnAddFT1.PerformClick()
+                                               dialog.cboFields2.SelectedItem = "Field1"
+                                               dialog.btnAddFT2.PerformClick()
+                                               dialog.rtTrack3.Text = "T3"
+                                               dialog.btnSC.PerformClick()
+                                           End Sub)
+                   main.cmdMagTrack.PerformClick()
+                   Assert.Equal({"A[Field3]B", "[Field1]", "T3"}, {main.MagTrack1, main.MagTrack2, main.MagTrack3})
+
+                   WhenShown("frmMagProp", Sub(f)
+                                               CType(f, frmMagProp).rtTrack1.Text = "Other"
+                                               CType(f, frmMagProp).btnClose.PerformClick()
+                                           End Sub)
+                   main.cmdMagTrack.PerformClick()
+                   Assert.Equal("A[Field3]B", main.MagTrack1)
+               End Sub)
+    End Sub
+End Class

@@ -1,0 +1,98 @@
+Imports System.IO
+Imports System.Reflection
+
+Public Class PrintTests
+    Private Shared ReadOnly PdfDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+
+    ''' <summary>Runs a command and gives back what it printed.</summary>
+    Friend Shared Function Output(ByVal command As String, ByVal args As String) As String
+        Using p As Process = Process.Start(New ProcessStartInfo(command, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Dim text As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return text
+        End Using
+    End Function
+
+    ''' <summary>Does the print action and waits for the card printer's PDF that it makes.</summary>
+    Friend Shared Function PrintedPdf(ByVal print As Action) As String
+        Directory.CreateDirectory(PdfDir)
+        Dim before As String() = Directory.GetFiles(PdfDir, "*.pdf")
+        print()
+        Dim pdf As String = Nothing
+        Assert.True(PumpUntil(Function()
+                                  pdf = Directory.GetFiles(PdfDir, "*.pdf").Except(before).FirstOrDefault()
+                                  Return pdf IsNot Nothing AndAlso Output("pdfinfo", """" & pdf & """").Contains("Pages:")
+                              End Function, 60), "no PDF came out of the card printer")
+        Return pdf
+    End Function
+
+    Friend Shared Function Pages(ByVal pdf As String) As Integer
+        Dim info As String = Output("pdfinfo", """" & pdf & """")
+        Return CInt(info.Split({vbLf}, StringSplitOptions.None).First(Function(l) l.StartsWith("Pages:")).Substring(6).Trim())
+    End Function
+
+    <Fact>
+    Sub CardPrintsFrontAndBackWithTheCurrentFieldValues()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   main.IDPrinter = "CardPrinter"
+                   AddText()
+                   gFormFront.Controls("Text1").Tag = "Name [Field1]"
+                   gFormFront.Controls("Text1").Width = 300
+                   main.txtCapture.Text = "<Alice+Smith>"
+                   Dim front As String = PrintedPdf(Sub() main.cmdPrint.PerformClick())
+                   Assert.Equal(1, Pages(front))
+                   Assert.Contains("Name Alice", Output("pdftotext", """" & front & """ -"))
+
+                   main.cmdNewPage.PerformClick()
+                   gFocusFace = "Back"
+                   AddText()
+                   gFormBack.Controls("Text1").Tag = "Surname [Field2]"
+                   gFormBack.Controls("Text1").Width = 300
+                   main.txtCapture.Text = "<Bob+Jones>"
+                   Dim both As String = PrintedPdf(Sub() main.cmdBtnPrint.PerformClick())
+                   Assert.Equal(2, Pages(both))
+                   Dim text As String = Output("pdftotext", """" & both & """ -")
+                   Assert.True(text.IndexOf("Name Bob") < text.IndexOf("Surname Jones"), text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub NoPrintWithoutAnInstalledIdPrinter()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   Dim seen As New List(Of String)
+                   Answer("OK", seen)
+                   main.cmdPrint.PerformClick()
+                   main.IDPrinter = "NoSuchPrinter"
+                   Answer("OK", seen)
+                   main.cmdPrint.PerformClick()
+                   Assert.Contains("An ID printer name is required", seen(0))
+                   Assert.Contains("Printer NoSuchPrinter is not valid", seen(1))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub TracksAreCutToTheirLengthsAndWrappedInTheBrandsSentinels()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   main.MagTrack1 = "[Field1]"
+                   main.MagTrack2 = "[Field2]"
+                   main.MagTrack3 = "[Field3]"
+                   main.txtCapture.Text = "<" & New String("a"c, 80) & "+" & New String("2"c, 40) & "+" & New String("3"c, 110) & ">"
+                   Assert.Equal({74, 35, 102}, {gMagneticStripe.Track1.Length, gMagneticStripe.Track2.Length, gMagneticStripe.Track3.Length})
+
+                   gMagneticStripe = New MagneticValues With {.Track1 = "ab1", .Track2 = "22", .Track3 = ""}
+                   Dim print As Type = GetType(frmMain).Assembly.GetType("CapturePrint.modPrint")
+                   Dim magCode As FieldInfo = print.GetField("m_MagCode", BindingFlags.Static Or BindingFlags.NonPublic)
+                   magCode.SetValue(Nothing, New MagneticValues)
+                   Dim sentinel As MethodInfo = print.GetMethod("MagSentinel", BindingFlags.Static Or BindingFlags.NonPublic)
+                   sentinel.Invoke(Nothing, {"Generic"})
+                   Dim generic As MagneticValues = magCode.GetValue(Nothing)
+                   Assert.Equal({"~1%AB1?", "~2;22?", Nothing}, {generic.Track1, generic.Track2, generic.Track3})
+                   sentinel.Invoke(Nothing, {"Zebra"})
+                   Dim zebra As MagneticValues = magCode.GetValue(Nothing)
+                   Assert.Equal({"${1AB1}$", "${222}$"}, {zebra.Track1, zebra.Track2})
+               End Sub)
+    End Sub
+End Class
