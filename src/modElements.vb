@@ -48,10 +48,10 @@ Module modElements
                 ctrlText.Location = PointFromString(g_xmlLayout(strProperties & ".Location"))
                 ctrlText.Size = CType(PointFromString(g_xmlLayout(strProperties & ".ElementSize")), Size)
                 ctrlText.Text = g_xmlLayout(strProperties & ".Text")
-                ' Colours are stored as KnownColor integers, matching SaveTextControl.
-                ctrlText.BackColor = Color.FromKnownColor(CInt(g_xmlLayout(strProperties & ".BackColor")))
+                ' Colours are stored by Color2String, matching SaveTextControl.
+                ctrlText.BackColor = ColorFromString(g_xmlLayout(strProperties & ".BackColor"))
                 ctrlText.Font = FontFromString(g_xmlLayout(strProperties & ".ElementFont"))
-                ctrlText.ForeColor = Color.FromKnownColor(CInt(g_xmlLayout(strProperties & ".ForeColor")))
+                ctrlText.ForeColor = ColorFromString(g_xmlLayout(strProperties & ".ForeColor"))
                 ctrlText.TextAlign = CInt(g_xmlLayout(strProperties & ".TextAlign"))
             End If
 
@@ -161,9 +161,9 @@ Module modElements
         g_xmlLayout(strFace & ctrlText.Name & ".Location") = ctrlText.Location.X & "," & ctrlText.Location.Y
         g_xmlLayout(strFace & ctrlText.Name & ".ElementSize") = ctrlText.Size.Width & "," & ctrlText.Size.Height
         g_xmlLayout(strFace & ctrlText.Name & ".Text") = CStr(ctrlText.Tag)
-        g_xmlLayout(strFace & ctrlText.Name & ".BackColor") = CStr(CInt(ctrlText.BackColor.ToKnownColor))
+        g_xmlLayout(strFace & ctrlText.Name & ".BackColor") = Color2String(ctrlText.BackColor)
         g_xmlLayout(strFace & ctrlText.Name & ".ElementFont") = Font2String(ctrlText.Font)
-        g_xmlLayout(strFace & ctrlText.Name & ".ForeColor") = CStr(CInt(ctrlText.ForeColor.ToKnownColor))
+        g_xmlLayout(strFace & ctrlText.Name & ".ForeColor") = Color2String(ctrlText.ForeColor)
         g_xmlLayout(strFace & ctrlText.Name & ".TextAlign") = CStr(CInt(ctrlText.TextAlign))
 
     End Sub

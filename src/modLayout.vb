@@ -196,6 +196,8 @@ Module modLayout
                             If sActive = "" Then
                                 CreateFrontFace()
                                 gFormFront.Tag = g_xmlLayout("Front.FaceOrientation")
+                                ' The face was shown, and sized, before its orientation was known.
+                                gFormFront.SetOrientation()
                                 gFormFront.objCount = g_xmlLayout("Front.objCount")
 
                                 If g_xmlLayout("Front.Image") <> "" Then
@@ -234,6 +236,7 @@ Module modLayout
                             If sActive = "Front" Then
                                 CreateBackFace()
                                 gFormBack.Tag = g_xmlLayout("Back.FaceOrientation")
+                                gFormBack.SetOrientation()
                                 gFormBack.objCount = g_xmlLayout("Back.objCount")
 
 

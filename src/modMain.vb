@@ -161,6 +161,18 @@ Module modMain
         Font2String = Input.FontFamily.Name & "," & Input.Size & "," & Input.Style
     End Function
 
+    Public Function Color2String(ByVal Input As Color) As String
+        ' A named colour keeps its KnownColor number; any other, such as one picked in the colour
+        ' dialog, is written as its ARGB value, which is negative for an opaque colour.
+        If Input.IsKnownColor Then Return CStr(CInt(Input.ToKnownColor))
+        Return CStr(Input.ToArgb)
+    End Function
+
+    Public Function ColorFromString(ByVal Input As String) As Color
+        If CInt(Input) > 0 Then Return Color.FromKnownColor(CInt(Input))
+        Return Color.FromArgb(CInt(Input))
+    End Function
+
     Public Function PointFromString(ByVal Input As String) As Point
         Dim converter As [TypeConverter] = TypeDescriptor.GetConverter(GetType(Point))
         ' Parses the PointConverter text form, for example "10, 20".
