@@ -41,6 +41,9 @@ Public Class frmMain
     End Sub
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load again whenever the window is made anew, as hiding from the taskbar
+        ' does; the server thread, started below, shows that Load has run.
+        If ServerThread.ThreadState <> Threading.ThreadState.Unstarted Then Exit Sub
         If gLayout2Open <> "" Then LoadLayout()
 
         'First Start Listening
@@ -321,9 +324,9 @@ Public Class frmMain
 
             Dim LocalEndPoint As New IPEndPoint(ipAdd, gPort)
             TCPListener = New TcpListener(LocalEndPoint)
-            ' The thread started on load ends when listening stops; a stopped thread cannot start
-            ' again, so a new one accepts from here on.
-            If ServerThread.ThreadState = Threading.ThreadState.Stopped Then
+            ' Load starts the first thread. Once started, a thread ends when it finds listening
+            ' stopped and cannot start again, so a new one accepts from here on.
+            If ServerThread.ThreadState <> Threading.ThreadState.Unstarted Then
                 ServerThread = New Thread(AddressOf CheckMessages)
                 ServerThread.Start()
             End If
