@@ -191,6 +191,7 @@ Partial Class frmMain
         '
         'cmdViewRaw
         '
+        Me.cmdViewRaw.CheckOnClick = True
         Me.cmdViewRaw.Name = "cmdViewRaw"
         Me.cmdViewRaw.Size = New System.Drawing.Size(221, 22)
         Me.cmdViewRaw.Text = "View Raw Data"

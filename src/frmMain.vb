@@ -28,9 +28,9 @@ Public Class frmMain
 
     Public arFields() As String
 
-    ' Runs on closing rather than on Disposed: by then the default instance that SaveXMLConfig
-    ' reads may already count as disposed and be made anew.
-    Private Sub frmMain_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosed
+    ' Runs on closing (Quit, or Application.Exit on a restart) rather than on Disposed: by then the
+    ' default instance that SaveXMLConfig reads may already count as disposed and be made anew.
+    Private Sub frmMain_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosing
         Try
             SaveXMLConfig()
             StopListening()

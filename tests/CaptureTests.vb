@@ -45,6 +45,8 @@ Public Class CaptureTests
                    Send(port, "<Ann+Lee>")
                    Assert.True(PumpUntil(Function() label.Text = "Ann-Lee"), label.Text)
                    Assert.Equal("TLee", gMagneticStripe.Track1)
+                   main.cmdViewRaw.PerformClick()
+                   Assert.True(main.txtCapture.Visible)
                    Assert.StartsWith("<Ann+Lee>", main.txtCapture.Text)
 
                    main.cmdEnable.PerformClick()
