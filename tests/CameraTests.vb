@@ -17,11 +17,9 @@ Public Class CameraTests
                                            shownSize = dialog.picCam.Size
                                            dialog.btnZoomOut.PerformClick()
                                            zoomedSize = dialog.picCam.Size
-                                           Dim press As New MouseEventArgs(MouseButtons.Left, 1, 50, 50, 0)
-                                           Dim drag As New MouseEventArgs(MouseButtons.Left, 0, 30, 40, 0)
                                            Dim before As Point = dialog.pnlImage.AutoScrollPosition
-                                           GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dialog.picCam, {press})
-                                           GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dialog.picCam, {drag})
+                                           Raise(dialog.picCam, "OnMouseDown", 50, 50)
+                                           Raise(dialog.picCam, "OnMouseMove", 30, 40)
                                            panned = dialog.pnlImage.AutoScrollPosition - New Size(before)
                                            dialog.btnAccept.PerformClick()
                                        End Sub)

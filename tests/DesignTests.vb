@@ -1,12 +1,4 @@
-Imports System.Reflection
-
 Public Class DesignTests
-    ''' <summary>Raises a mouse or click event on a control as the window system would.</summary>
-    Private Shared Sub Raise(ByVal target As Control, ByVal handler As String, Optional ByVal x As Integer = 0, Optional ByVal y As Integer = 0)
-        Dim args As EventArgs = If(handler = "OnClick", EventArgs.Empty, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
-        GetType(Control).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {args})
-    End Sub
-
     Private Shared Function Handles8(ByVal face As Form) As List(Of Label)
         Return face.Controls.OfType(Of Label).Where(Function(l) l.Name = "").ToList()
     End Function
@@ -48,8 +40,7 @@ Public Class DesignTests
                    WhenShown("frmInput", Sub(f)
                                              Dim input As frmInput = f
                                              input.txtInput.Text = " Typed "
-                                             Dim enter As New KeyPressEventArgs(ChrW(13))
-                                             GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(input.txtInput, {enter})
+                                             Raise(input.txtInput, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
                                          End Sub)
                    Assert.Equal("Typed", GetInput("Enter new layout name..."))
                End Sub)

@@ -106,6 +106,16 @@ Friend Module UI
                                     End Sub)
     End Sub
 
+    ''' <summary>Raises an event on a control as the window system would, through its On... method.</summary>
+    Sub Raise(ByVal target As Control, ByVal handler As String, ByVal args As EventArgs)
+        GetType(Control).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>A click, or a left-button mouse event at x, y.</summary>
+    Sub Raise(ByVal target As Control, ByVal handler As String, Optional ByVal x As Integer = 0, Optional ByVal y As Integer = 0)
+        Raise(target, handler, If(handler = "OnClick", EventArgs.Empty, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)))
+    End Sub
+
     ''' <summary>Lets the UI thread handle its messages until the condition holds.</summary>
     Function PumpUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20) As Boolean
         Dim limit As Date = Now.AddSeconds(seconds)
