@@ -8,10 +8,6 @@ Imports System.Threading
 Namespace RDC.CameraSDK
     Public Class ConnectionEventArgs
         Inherits EventArgs
-        Public ReadOnly DeviceName As String
-        Public Sub New(ByVal name As String)
-            DeviceName = name
-        End Sub
     End Class
 
     Public Class DeviceListEventArgs
@@ -23,7 +19,7 @@ Namespace RDC.CameraSDK
     End Class
 
     Public Class Camera
-        Public Const DeviceName As String = "Stand-in Camera"
+        Private Const DeviceName As String = "Stand-in Camera"
         Public Event Connected(ByVal sender As Object, ByVal e As ConnectionEventArgs)
         Public Event ConnectionFailed(ByVal sender As Object, ByVal e As ConnectionEventArgs)
         Public Event DevicesEnumerated(ByVal sender As Object, ByVal e As DeviceListEventArgs)
@@ -43,9 +39,9 @@ Namespace RDC.CameraSDK
         Public Sub Connect(ByVal name As String)
             m_Connected = m_Started AndAlso name = DeviceName
             If m_Connected Then
-                RaiseEvent Connected(Me, New ConnectionEventArgs(name))
+                RaiseEvent Connected(Me, New ConnectionEventArgs)
             Else
-                RaiseEvent ConnectionFailed(Me, New ConnectionEventArgs(name))
+                RaiseEvent ConnectionFailed(Me, New ConnectionEventArgs)
             End If
         End Sub
 
