@@ -130,41 +130,45 @@ Module modPrint
                     SendPassThroughDataCard(e.Graphics, gMagneticStripe.Track1, gMagneticStripe.Track2, gMagneticStripe.Track3)
                 Case "NBS"
                     Dim hdc As IntPtr = e.Graphics.GetHdc
+                    Try
 
-                    Dim lf2 As New LOGFONT
-                    Dim font As IntPtr
-                    Dim hFont As IntPtr
-                    Dim r1 As Integer
-                    Dim ptrFontTrack As IntPtr
+                        Dim lf2 As New LOGFONT
+                        Dim font As IntPtr
+                        Dim hFont As IntPtr
+                        Dim r1 As Integer
+                        Dim ptrFontTrack As IntPtr
 
-                    ' The track is chosen by the face name of the font selected into the printer
-                    ' DC before ExtTextOut.
-                    lf2.lfFaceName = "Track 1 - Magnetic stripe"
-                    font = CreateFontIndirect(lf2)
-                    hFont = SelectObject(hdc, font)
-
-                    If gMagneticStripe.Track1.Length > 0 Then
-                        ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track1, gMagneticStripe.Track1.Length, 0)
-                    End If
-
-                    If gMagneticStripe.Track2.Length > 0 Then
-                        lf2.lfFaceName = "Track 2 - Magnetic stripe"
+                        ' The track is chosen by the face name of the font selected into the printer
+                        ' DC before ExtTextOut.
+                        lf2.lfFaceName = "Track 1 - Magnetic stripe"
                         font = CreateFontIndirect(lf2)
-                        ptrFontTrack = SelectObject(hdc, font)
-                        ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track2, gMagneticStripe.Track2.Length, 0)
-                    End If
+                        hFont = SelectObject(hdc, font)
 
-                    If gMagneticStripe.Track3.Length > 0 Then
-                        lf2.lfFaceName = "Track 3 - Magnetic stripe"
-                        font = CreateFontIndirect(lf2)
-                        ptrFontTrack = SelectObject(hdc, font)
-                        ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track3, gMagneticStripe.Track3.Length, 0)
-                    End If
+                        If gMagneticStripe.Track1.Length > 0 Then
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track1, gMagneticStripe.Track1.Length, 0)
+                        End If
 
-                    r1 = CInt(SelectObject(hdc, hFont))
+                        If gMagneticStripe.Track2.Length > 0 Then
+                            lf2.lfFaceName = "Track 2 - Magnetic stripe"
+                            font = CreateFontIndirect(lf2)
+                            ptrFontTrack = SelectObject(hdc, font)
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track2, gMagneticStripe.Track2.Length, 0)
+                        End If
 
-                    r1 = DeleteObject(CInt(font))
-                    e.Graphics.ReleaseHdc(hdc)
+                        If gMagneticStripe.Track3.Length > 0 Then
+                            lf2.lfFaceName = "Track 3 - Magnetic stripe"
+                            font = CreateFontIndirect(lf2)
+                            ptrFontTrack = SelectObject(hdc, font)
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track3, gMagneticStripe.Track3.Length, 0)
+                        End If
+
+                        r1 = CInt(SelectObject(hdc, hFont))
+
+                        r1 = DeleteObject(CInt(font))
+                    Finally
+                        ' The HDC is released even when the gdi32 calls throw, as in SendPassThroughDataCard.
+                        e.Graphics.ReleaseHdc(hdc)
+                    End Try
 
 
                 Case Else
@@ -175,21 +179,24 @@ Module modPrint
                     End If
 
                     Dim hdc As IntPtr = e.Graphics.GetHdc
+                    Try
 
-                    'Write track values
-                    If gMagneticStripe.Track1.Length > 0 Then
-                        ' MagSentinel, called above, must run first, because it fills m_MagCode
-                        ' for each non-empty track.
-                        ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track1, m_MagCode.Track1.Length, 0)
-                    End If
-                    If gMagneticStripe.Track2.Length > 0 Then
-                        ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track2, m_MagCode.Track2.Length, 0)
-                    End If
-                    If gMagneticStripe.Track3.Length > 0 Then
-                        ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track3, m_MagCode.Track3.Length, 0)
-                    End If
+                        'Write track values
+                        If gMagneticStripe.Track1.Length > 0 Then
+                            ' MagSentinel, called above, must run first, because it fills m_MagCode
+                            ' for each non-empty track.
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track1, m_MagCode.Track1.Length, 0)
+                        End If
+                        If gMagneticStripe.Track2.Length > 0 Then
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track2, m_MagCode.Track2.Length, 0)
+                        End If
+                        If gMagneticStripe.Track3.Length > 0 Then
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track3, m_MagCode.Track3.Length, 0)
+                        End If
 
-                    e.Graphics.ReleaseHdc(hdc)
+                    Finally
+                        e.Graphics.ReleaseHdc(hdc)
+                    End Try
 
             End Select
             e.HasMorePages = False

@@ -58,6 +58,26 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Sub CardsWithTracksPrintOnZebraAndNbsAndPrintingGoesOn()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   main.IDPrinter = "CardPrinter"
+                   main.MagTrack1 = "[Field1]"
+                   main.MagTrack2 = "[Field2]"
+                   AddText()
+                   gFormFront.Controls("Text1").Tag = "[Field1]"
+                   For Each brand As String In {"Zebra", "NBS", "Zebra"}
+                       main.IDPrinterBrand = brand
+                       main.txtCapture.Text = "<" & brand & "+1234>"
+                       Dim pdf As String = PrintedPdf(Sub() main.cmdPrint.PerformClick())
+                       GC.Collect()
+                       GC.WaitForPendingFinalizers()
+                       Assert.Contains(brand, Output("pdftotext", """" & pdf & """ -"))
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
     Sub NoPrintWithoutAnInstalledIdPrinter()
         UI.Run(Sub()
                    Dim main As frmMain = StartWithLayout("Card")
