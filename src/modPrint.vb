@@ -256,7 +256,9 @@ Module modPrint
                     gr.FillRectangle(brush, l, t, w, h)
                 End If
 
-                rect = New RectangleF(l, t, w, h)
+                ' Mono's print Graphics draws only the text whose layout rectangle touches the page
+                ' origin, so the rectangle starts at 0,0 and the Graphics is moved to the label's corner.
+                rect = New RectangleF(0, 0, w, h)
 
                 brush = New SolidBrush(lbl.ForeColor)
 
@@ -270,7 +272,9 @@ Module modPrint
                     Case ContentAlignment.MiddleRight : frmt.Alignment = StringAlignment.Far
                 End Select
 
+                gr.TranslateTransform(l, t)
                 gr.DrawString(lbl.Text, lbl.Font, brush, rect, frmt)
+                gr.TranslateTransform(-l, -t)
                 brush.Dispose()
 
             Case "PictureBox"

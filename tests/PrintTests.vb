@@ -38,7 +38,7 @@ Public Class PrintTests
                    main.IDPrinter = "CardPrinter"
                    AddText()
                    gFormFront.Controls("Text1").Tag = "Name [Field1]"
-                   gFormFront.Controls("Text1").Width = 300
+                   gFormFront.Controls("Text1").SetBounds(120, 80, 200, 30)
                    main.txtCapture.Text = "<Alice+Smith>"
                    Dim front As String = PrintedPdf(Sub() main.cmdPrint.PerformClick())
                    Assert.Equal(1, Pages(front))
@@ -48,7 +48,7 @@ Public Class PrintTests
                    gFocusFace = "Back"
                    AddText()
                    gFormBack.Controls("Text1").Tag = "Surname [Field2]"
-                   gFormBack.Controls("Text1").Width = 300
+                   gFormBack.Controls("Text1").SetBounds(150, 100, 200, 30)
                    main.txtCapture.Text = "<Bob+Jones>"
                    Dim both As String = PrintedPdf(Sub() main.cmdBtnPrint.PerformClick())
                    Assert.Equal(2, Pages(both))
