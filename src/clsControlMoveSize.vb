@@ -179,9 +179,10 @@ Public Class clsControlMoveSize
 		'record height and width
 		'dragging indicates whether mouse is being dragged
 		dragging = True
-		' Only the start bounds are recorded here. Handles are not repositioned until MouseUp,
-		' so e.X and e.Y in lbl_MouseMove stay measured from where the grabbed handle sat when
-		' the drag began.
+		' Only the start bounds and the pointer's screen position are recorded here. Handles are
+		' not repositioned until MouseUp; lbl_MouseMove sizes by how far the pointer has moved
+		' from where the handle was grabbed.
+		mouseLocation = Cursor.Position
 		start_Left = m_control.Left
 		start_Top = m_control.Top
 		start_Width = m_control.Width
@@ -200,6 +201,8 @@ Public Class clsControlMoveSize
 		w = m_control.Width
 		t = m_control.Top
 		h = m_control.Height
+		' e.X and e.Y become that distance: Mono measures a hidden handle's MouseMove in its parent.
+		e = New MouseEventArgs(e.Button, e.Clicks, Cursor.Position.X - mouseLocation.X, Cursor.Position.Y - mouseLocation.Y, e.Delta)
 		If dragging Then
 			Select Case CType(sender, Label).TabIndex
 				Case 0

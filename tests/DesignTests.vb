@@ -83,6 +83,19 @@ Public Class DesignTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Drags a handle as a user's drag reaches the program under Mono: the pointer really moves, and
+    ''' the handle, hidden once grabbed, gets its MouseMove in its parent's coordinates.
+    ''' </summary>
+    Private Shared Sub DragHandle(ByVal handle As Label, ByVal dx As Integer, ByVal dy As Integer)
+        Dim grab As Point = handle.PointToScreen(New Point(3, 3))
+        Cursor.Position = grab
+        Raise(handle, "OnMouseDown", 3, 3)
+        Cursor.Position = grab + New Size(dx, dy)
+        Raise(handle, "OnMouseMove", handle.Left + 3 + dx, handle.Top + 3 + dy)
+        Raise(handle, "OnMouseUp", handle.Left + 3 + dx, handle.Top + 3 + dy)
+    End Sub
+
     <Fact>
     Sub ElementIsSelectedMovedResizedAndDeselected()
         UI.Run(Sub()
@@ -103,17 +116,12 @@ Public Class DesignTests
                    Assert.Equal(New Point(60, 60), text.Location)
 
                    Dim bottomRight As Label = Handles8(gFormFront).First(Function(h) h.TabIndex = 4)
-                   Raise(bottomRight, "OnMouseDown")
-                   Raise(bottomRight, "OnMouseMove", 30, 10)
+                   DragHandle(bottomRight, 30, 10)
                    Assert.Equal(New Size(130, 40), text.Size)
-                   Raise(bottomRight, "OnMouseMove", -500, -500)
-                   Raise(bottomRight, "OnMouseUp")
+                   DragHandle(bottomRight, -500, -500)
                    Assert.Equal(New Size(20, 20), text.Size)
 
-                   Dim topLeft As Label = Handles8(gFormFront).First(Function(h) h.TabIndex = 0)
-                   Raise(topLeft, "OnMouseDown")
-                   Raise(topLeft, "OnMouseMove", 500, 500)
-                   Raise(topLeft, "OnMouseUp")
+                   DragHandle(Handles8(gFormFront).First(Function(h) h.TabIndex = 0), 500, 500)
                    Assert.Equal(New Rectangle(60, 60, 20, 20), text.Bounds)
 
                    Raise(gFormFront.pnlFace, "OnClick")
