@@ -24,6 +24,11 @@ Public Class frmLayout
     End Sub
 
     Private Sub frmLayout_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
+        ' Mono raises no Leave on the face that loses the focus, so the other faces' panels are
+        ' hidden here too: only the focused face shows its panel.
+        For Each face As frmLayout In MdiParent.MdiChildren
+            If face IsNot Me Then face.pnlFace.Visible = False
+        Next
         pnlFace.Visible = True
         gFocusFace = Me.Text
     End Sub

@@ -96,6 +96,18 @@ Public Class DesignTests
         Raise(handle, "OnMouseUp", handle.Left + 3 + dx, handle.Top + 3 + dy)
     End Sub
 
+    ''' <summary>
+    ''' What a click on an element of another face raises under Mono: the face left loses the focus
+    ''' (no Leave), the element's face gets it, then the element gets the mouse.
+    ''' </summary>
+    Private Shared Sub ClickFromFace(ByVal left As Form, ByVal element As Control)
+        Raise(left, "OnLostFocus", EventArgs.Empty)
+        Raise(element.Parent, "OnGotFocus", EventArgs.Empty)
+        Raise(element, "OnMouseDown")
+        Raise(element, "OnClick")
+        Raise(element, "OnMouseUp")
+    End Sub
+
     <Fact>
     Sub ElementIsSelectedMovedResizedAndDeselected()
         UI.Run(Sub()
@@ -144,6 +156,29 @@ Public Class DesignTests
                    main.cmdDelete.PerformClick()
                    Assert.False(gFormFront.Controls.ContainsKey("Text2"))
                    Assert.Equal("", gFocusObject)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub BackElementIsEditedAndDeletedAfterAFrontElementWasClicked()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   AddText()
+                   main.cmdNewPage.PerformClick()
+                   gFocusFace = "Back"
+                   AddText()
+                   ClickFromFace(gFormBack, gFormFront.Controls("Text1"))
+                   ClickFromFace(gFormFront, gFormBack.Controls("Text1"))
+                   WhenShown("frmTextProp", Sub(f)
+                                                CType(f, frmTextProp).txtSample.Text = "Back"
+                                                CType(f, frmTextProp).btnApply.PerformClick()
+                                            End Sub)
+                   main.cmdTextProp.PerformClick()
+                   Assert.Equal({"Text1", "Back"}, {gFormFront.Controls("Text1").Tag, gFormBack.Controls("Text1").Tag})
+
+                   main.cmdDelete.PerformClick()
+                   Assert.True(gFormFront.Controls.ContainsKey("Text1"))
+                   Assert.False(gFormBack.Controls.ContainsKey("Text1"))
                End Sub)
     End Sub
 
@@ -224,6 +259,7 @@ Public Class DesignTests
         UI.Run(Sub()
                    Dim main As frmMain = StartWithLayout("Card")
                    CreateBackFace()
+                   Raise(gFormFront, "OnGotFocus", EventArgs.Empty)
                    Dim background As New Bitmap(30, 50)
                    WhenShown("frmFaceProp", Sub(f)
                                                 Dim dialog As frmFaceProp = f
