@@ -182,7 +182,7 @@ Public Class clsControlMoveSize
 		' Only the start bounds and the pointer's screen position are recorded here. Handles are
 		' not repositioned until MouseUp; lbl_MouseMove sizes by how far the pointer has moved
 		' from where the handle was grabbed.
-		mouseLocation = Cursor.Position
+		mouseLocation = CType(sender, Label).PointToScreen(e.Location)
 		start_Left = m_control.Left
 		start_Top = m_control.Top
 		start_Width = m_control.Width
