@@ -256,9 +256,9 @@ Module modPrint
                     gr.FillRectangle(brush, l, t, w, h)
                 End If
 
-                ' Mono's print Graphics draws only the text whose layout rectangle touches the page
-                ' origin, so the rectangle starts at 0,0 and the Graphics is moved to the label's corner.
-                rect = New RectangleF(0, 0, w, h)
+                ' The text is placed in points, 0.72 of the page's 1/100 inch: Mono's print Graphics
+                ' takes a text rectangle in 1/100 inch as if it were in points, and clips the text away.
+                rect = New RectangleF(l * 0.72F, t * 0.72F, w * 0.72F, h * 0.72F)
 
                 brush = New SolidBrush(lbl.ForeColor)
 
@@ -272,9 +272,9 @@ Module modPrint
                     Case ContentAlignment.MiddleRight : frmt.Alignment = StringAlignment.Far
                 End Select
 
-                gr.TranslateTransform(l, t)
+                gr.PageUnit = GraphicsUnit.Point
                 gr.DrawString(lbl.Text, lbl.Font, brush, rect, frmt)
-                gr.TranslateTransform(-l, -t)
+                gr.PageUnit = GraphicsUnit.Display
                 brush.Dispose()
 
             Case "PictureBox"

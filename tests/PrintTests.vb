@@ -31,6 +31,15 @@ Public Class PrintTests
         Return CInt(info.Split({vbLf}, StringSplitOptions.None).First(Function(l) l.StartsWith("Pages:")).Substring(6).Trim())
     End Function
 
+    ''' <summary>Where each word of a PDF lies across its page, in points (1/72 inch).</summary>
+    Private Shared Function WordSpans(ByVal pdf As String) As Dictionary(Of String, Double())
+        Dim spans As New Dictionary(Of String, Double())
+        For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(Output("pdftotext", "-bbox """ & pdf & """ -"), "xMin=""([\d.]+)"" yMin=""[\d.]+"" xMax=""([\d.]+)""[^>]*>([^<]+)<")
+            spans(m.Groups(3).Value) = {Double.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), Double.Parse(m.Groups(2).Value, Globalization.CultureInfo.InvariantCulture)}
+        Next
+        Return spans
+    End Function
+
     <Fact>
     Sub CardPrintsFrontAndBackWithTheCurrentFieldValues()
         UI.Run(Sub()
@@ -49,11 +58,16 @@ Public Class PrintTests
                    AddText()
                    gFormBack.Controls("Text1").Tag = "Surname [Field2]"
                    gFormBack.Controls("Text1").SetBounds(150, 100, 200, 30)
+                   CType(gFormBack.Controls("Text1"), Label).TextAlign = ContentAlignment.MiddleRight
                    main.txtCapture.Text = "<Bob+Jones>"
                    Dim both As String = PrintedPdf(Sub() main.cmdBtnPrint.PerformClick())
                    Assert.Equal(2, Pages(both))
                    Dim text As String = Output("pdftotext", """" & both & """ -")
                    Assert.True(text.IndexOf("Name Bob") < text.IndexOf("Surname Jones"), text)
+                   ' A page unit of 1/100 inch is 0.72 point: centred on 220, and ending at 350.
+                   Dim spans As Dictionary(Of String, Double()) = WordSpans(both)
+                   Assert.InRange((spans("Name")(0) + spans("Bob")(1)) / 2, 220 * 0.72 - 3, 220 * 0.72 + 3)
+                   Assert.InRange(spans("Jones")(1), 350 * 0.72 - 3, 350 * 0.72 + 3)
                End Sub)
     End Sub
 
