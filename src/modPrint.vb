@@ -130,8 +130,8 @@ Module modPrint
                     SendPassThroughDataCard(e.Graphics, gMagneticStripe.Track1, gMagneticStripe.Track2, gMagneticStripe.Track3)
                 Case "NBS"
                     Dim hdc As IntPtr = e.Graphics.GetHdc
-                    Try
 
+                    Try
                         Dim lf2 As New LOGFONT
                         Dim font As IntPtr
                         Dim hFont As IntPtr
@@ -179,8 +179,8 @@ Module modPrint
                     End If
 
                     Dim hdc As IntPtr = e.Graphics.GetHdc
-                    Try
 
+                    Try
                         'Write track values
                         If gMagneticStripe.Track1.Length > 0 Then
                             ' MagSentinel, called above, must run first, because it fills m_MagCode
@@ -193,7 +193,6 @@ Module modPrint
                         If gMagneticStripe.Track3.Length > 0 Then
                             ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track3, m_MagCode.Track3.Length, 0)
                         End If
-
                     Finally
                         e.Graphics.ReleaseHdc(hdc)
                     End Try
