@@ -97,11 +97,13 @@ Module modPrint
         End If
 
         If Not frm.BackgroundImage Is Nothing Then
-            ' The first rectangle is the destination, sized to the form. The whole background
-            ' image is stretched into it.
-            Dim sr As RectangleF = New RectangleF(0, 0, frm.Width, frm.Height)
+            ' The first rectangle is the destination, sized to the form in points, as DrawPictureBox
+            ' places pictures. The whole background image is stretched into it.
+            Dim sr As RectangleF = New RectangleF(0, 0, frm.Width * 0.72F, frm.Height * 0.72F)
             Dim dr As RectangleF = New RectangleF(0, 0, frm.BackgroundImage.Width, frm.BackgroundImage.Height)
+            e.Graphics.PageUnit = GraphicsUnit.Point
             e.Graphics.DrawImage(frm.BackgroundImage, sr, dr, GraphicsUnit.Pixel)
+            e.Graphics.PageUnit = GraphicsUnit.Display
         End If
 
         ' Index 0 is the top of the Windows Forms z-order. Walking backwards paints the rear
@@ -344,7 +346,12 @@ Module modPrint
                     rDst = New RectangleF(l, t, w, h)
                     rSrc = New RectangleF(0, 0, w, h)
             End Select
+            ' The destination is placed in points, as the text in DrawControl: Mono's print Graphics
+            ' takes it in 1/100 inch as if it were in points.
+            rDst = New RectangleF(rDst.X * 0.72F, rDst.Y * 0.72F, rDst.Width * 0.72F, rDst.Height * 0.72F)
+            gr.PageUnit = GraphicsUnit.Point
             gr.DrawImage(pb.Image, rDst, rSrc, GraphicsUnit.Pixel)
+            gr.PageUnit = GraphicsUnit.Display
         End If
     End Sub
 

@@ -71,6 +71,34 @@ Public Class PrintTests
                End Sub)
     End Sub
 
+    ''' <summary>The first printed page at 100 dpi, one pixel per 1/100 inch.</summary>
+    Private Shared Function PrintedPage(ByVal pdf As String) As Bitmap
+        Dim png As String = Path.ChangeExtension(pdf, Nothing)
+        Output("pdftoppm", "-r 100 -png -singlefile """ & pdf & """ """ & png & """")
+        Return New Bitmap(png & ".png")
+    End Function
+
+    <Fact>
+    Sub PicturesPrintAtTheirPlace()
+        UI.Run(Sub()
+                   Dim main As frmMain = StartWithLayout("Card")
+                   main.IDPrinter = "CardPrinter"
+                   Dim blue As New Bitmap(10, 6)
+                   Dim red As New Bitmap(8, 6)
+                   Graphics.FromImage(blue).Clear(Color.Blue)
+                   Graphics.FromImage(red).Clear(Color.Red)
+                   gFormFront.BackgroundImage = blue
+                   AddImage()
+                   Dim picture As PictureBox = gFormFront.Controls.OfType(Of PictureBox).First()
+                   picture.Image = red
+                   picture.SetBounds(60, 40, 80, 60)
+                   Dim page As Bitmap = PrintedPage(PrintedPdf(Sub() main.cmdPrint.PerformClick()))
+                   ' Red from 60,40 to 140,100 on a blue card 375 by 225, white beyond it.
+                   Dim seen As String = String.Join(" ", {New Point(63, 43), New Point(137, 97), New Point(143, 103), New Point(372, 222), New Point(378, 228)}.Select(Function(p) page.GetPixel(p.X, p.Y).Name))
+                   Assert.Equal("ffff0000 ffff0000 ff0000ff ff0000ff ffffffff", seen)
+               End Sub)
+    End Sub
+
     <Fact>
     Sub CardsWithTracksPrintOnZebraAndNbsAndPrintingGoesOn()
         UI.Run(Sub()
