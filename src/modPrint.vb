@@ -76,6 +76,9 @@ Module modPrint
                 bDuplexed = Not bFaceOnly
                 ' Every job starts on the front; PrintPage switches to the back itself.
                 m_strFace = "Front"
+                ' The page takes the front's orientation here: Mono keeps this one for the whole job
+                ' and ignores the one QueryPageSettings sets.
+                PrintDoc1.DefaultPageSettings.Landscape = (gFormFront.Tag = "Landscape")
                 PrintDoc1.Print()
             Else
                 MsgBox("Printer " & frmMain.IDPrinter & " is not valid. Select a valid one in the design mode. Print Canceled")

@@ -79,7 +79,7 @@ Public Class PrintTests
     End Function
 
     <Fact>
-    Sub PicturesPrintAtTheirPlace()
+    Sub PicturesPrintAtTheirPlaceOnAPageOfTheFrontsOrientation()
         UI.Run(Sub()
                    Dim main As frmMain = StartWithLayout("Card")
                    main.IDPrinter = "CardPrinter"
@@ -96,6 +96,12 @@ Public Class PrintTests
                    ' Red from 60,40 to 140,100 on a blue card 375 by 225, white beyond it.
                    Dim seen As String = String.Join(" ", {New Point(63, 43), New Point(137, 97), New Point(143, 103), New Point(372, 222), New Point(378, 228)}.Select(Function(p) page.GetPixel(p.X, p.Y).Name))
                    Assert.Equal("ffff0000 ffff0000 ff0000ff ff0000ff ffffffff", seen)
+                   Assert.True(page.Width > page.Height, "a Landscape front printed on a portrait page")
+
+                   gFormFront.Tag = "Portrait"
+                   gFormFront.SetOrientation()
+                   page = PrintedPage(PrintedPdf(Sub() main.cmdPrint.PerformClick()))
+                   Assert.True(page.Width < page.Height, "a Portrait front printed on a landscape page")
                End Sub)
     End Sub
 
