@@ -90,7 +90,8 @@ Public Class clsControlMoveSize
 	End Sub
 	Private Function ctl_FindLocation() As Point
 		Dim pt As Point
-		pt = m_control.Location
+		' In the form's coordinates, where ctl_MouseDown puts the control.
+		pt = m_control.FindForm().PointToClient(m_control.Parent.PointToScreen(m_control.Location))
 		Return pt
 	End Function
 	Public Sub Remove(Optional ByVal Hide_Handles As Boolean = True)
@@ -219,15 +220,15 @@ Public Class clsControlMoveSize
 					Else
 						t = start_Top + start_Height - MIN_SIZE
 					End If
-					w = start_Left + start_Width - m_control.Left
-					h = start_Top + start_Height - m_control.Top
+					w = start_Left + start_Width - l
+					h = start_Top + start_Height - t
 				Case 1
 					If start_Top + e.Y < start_Top + start_Height - MIN_SIZE Then
 						t = start_Top + e.Y
 					Else
 						t = start_Top + start_Height - MIN_SIZE
 					End If
-					h = start_Top + start_Height - m_control.Top
+					h = start_Top + start_Height - t
 				Case 2
 					' Right and bottom edges move by the mouse offset but never shrink below
 					' MIN_SIZE. Dragging 30 px left on a 200 px wide control gives a width of
@@ -242,7 +243,7 @@ Public Class clsControlMoveSize
 					Else
 						t = start_Top + start_Height - MIN_SIZE
 					End If
-					h = start_Top + start_Height - m_control.Top
+					h = start_Top + start_Height - t
 				Case 3
 					If start_Width + e.X > MIN_SIZE Then
 						w = start_Width + e.X
@@ -272,7 +273,7 @@ Public Class clsControlMoveSize
 					Else
 						l = start_Left + start_Width - MIN_SIZE
 					End If
-					w = start_Left + start_Width - m_control.Left
+					w = start_Left + start_Width - l
 					If start_Height + e.Y > MIN_SIZE Then
 						h = start_Height + e.Y
 					Else
@@ -284,11 +285,11 @@ Public Class clsControlMoveSize
 					Else
 						l = start_Left + start_Width - MIN_SIZE
 					End If
-					w = start_Left + start_Width - m_control.Left
+					w = start_Left + start_Width - l
 			End Select
-			'ensure position of control within container
-			If l < 0 Then l = 0 Else l = l
-			If t < 0 Then t = 0 Else t = t
+			'ensure position of control within container; the opposite edge stays where it is
+			If l < 0 Then w += l : l = 0
+			If t < 0 Then h += t : t = 0
 			m_control.SetBounds(l, t, w, h)
 		End If
 	End Sub

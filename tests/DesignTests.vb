@@ -135,6 +135,8 @@ Public Class DesignTests
 
                    DragHandle(Handles8(gFormFront).First(Function(h) h.TabIndex = 0), 500, 500)
                    Assert.Equal(New Rectangle(60, 60, 20, 20), text.Bounds)
+                   DragHandle(Handles8(gFormFront).First(Function(h) h.TabIndex = 0), -10, -5)
+                   Assert.Equal(New Rectangle(50, 55, 30, 25), text.Bounds)
 
                    Raise(gFormFront.pnlFace, "OnClick")
                    Assert.Equal("", gFocusObject)
