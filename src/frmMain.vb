@@ -278,8 +278,11 @@ Public Class frmMain
                 Dim Stream As NetworkStream
                 Stream = TCPClient.GetStream
 
-                Dim strBuffer(TCPClient.ReceiveBufferSize) As Byte
-                Stream.Read(strBuffer, 0, TCPClient.ReceiveBufferSize)
+                ' The sender closes the connection after the record, which may come in several
+                ' segments, so everything up to the close is read.
+                Dim msRecord As New IO.MemoryStream
+                Stream.CopyTo(msRecord)
+                Dim strBuffer() As Byte = msRecord.ToArray()
                 System.Windows.Forms.Application.DoEvents()
 
                 Dim strTmp As String
@@ -287,7 +290,7 @@ Public Class frmMain
                 Dim args(0) As Object
                 args(0) = strTmp
                 Me.Invoke(New MessageDelegate(AddressOf GetMessage), args)
-                System.Array.Clear(strBuffer, 0, TCPClient.ReceiveBufferSize)
+                System.Array.Clear(strBuffer, 0, strBuffer.Length)
                 System.Windows.Forms.Application.DoEvents()
                 TCPClient.Close()
                 TCPListener.Stop()

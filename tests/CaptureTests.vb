@@ -10,8 +10,8 @@ Public Class CaptureTests
         Return label
     End Function
 
-    ''' <summary>Sends a record as the capture printer queue does, once the program accepts.</summary>
-    Private Shared Sub Send(ByVal port As Integer, ByVal record As String)
+    ''' <summary>Sends a record as the capture printer queue does, once the program accepts, in parts a moment apart.</summary>
+    Private Shared Sub Send(ByVal port As Integer, ByVal ParamArray parts As String())
         Dim client As TcpClient = Nothing
         Assert.True(PumpUntil(Function()
                                   Try
@@ -22,8 +22,11 @@ Public Class CaptureTests
                                   End Try
                               End Function, 5), "nothing accepts on port " & port)
         Using client
-            Dim bytes As Byte() = Encoding.ASCII.GetBytes(record)
-            client.GetStream().Write(bytes, 0, bytes.Length)
+            For Each part As String In parts
+                Dim bytes As Byte() = Encoding.ASCII.GetBytes(part)
+                client.GetStream().Write(bytes, 0, bytes.Length)
+                Threading.Thread.Sleep(300)
+            Next
         End Using
     End Sub
 
@@ -54,6 +57,8 @@ Public Class CaptureTests
                    main.cmdEnable.PerformClick()
                    Send(port, "<Bo+Ng>")
                    Assert.True(PumpUntil(Function() label.Text = "Bo-Ng"), label.Text)
+                   Send(port, "<Cy", "+Po>")
+                   Assert.True(PumpUntil(Function() label.Text = "Cy-Po"), label.Text)
                    main.cmdEnable.PerformClick()
                End Sub)
     End Sub
