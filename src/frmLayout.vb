@@ -18,8 +18,8 @@ Public Class frmLayout
     End Sub
 
     Private Sub frmLayout_ControlRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles Me.ControlRemoved
-        If e.Control.Name.StartsWith("Text") Or e.Control.Name = "Image" Then
-            RemoveHandler e.Control.MouseClick, AddressOf Control_Focused
+        If e.Control.Name.StartsWith("Text") Or e.Control.Name.StartsWith("Image") Then
+            RemoveHandler e.Control.MouseDown, AddressOf Control_Focused
         End If
     End Sub
 
@@ -74,6 +74,7 @@ Public Class frmLayout
             If ctrl.Name = strName Then
                 Me.Controls.Remove(ctrl)
                 If cCMS.IsVisible Then cCMS.Remove(True)
+                ctrl.Dispose()
                 ' Leaving the loop right after Remove keeps the For Each from continuing over a
                 ' changed collection.
                 Exit For
@@ -107,6 +108,7 @@ Public Class frmLayout
             Next
         Next
         p.Dispose()
+        dc.Dispose()
         pnlFace.BackgroundImage = bmpBGND
     End Sub
     Public Sub Control_Focused(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -158,7 +160,10 @@ Public Class frmLayout
         gpCorner.AddArc(New Rectangle(0, Me.Height - 21, 20, 20), 90, 90)
 
         gpCorner.CloseFigure()
+        Dim rgnOld As Region = Me.Region
         Me.Region = New Region(gpCorner)
+        If rgnOld IsNot Nothing Then rgnOld.Dispose()
+        gpCorner.Dispose()
         Me.BackColor = Color.White
     End Sub
     Public Sub RenderDB()
@@ -196,16 +201,17 @@ Public Class frmLayout
         Dim strValue As String
         Dim strField As String
         lStart = InStr(strReturn, "[")
-        lEnd = InStr(strReturn, "]")
+        ' The closing bracket is looked for after the opening one.
+        lEnd = InStr(lStart + 1, strReturn, "]")
         While lStart > 0 And lEnd > 0
             ' InStr is 1-based and Substring 0-based, so this takes the text between the brackets:
             ' "[Field2]" gives lStart 1, lEnd 8, Substring(1, 6) = "Field2".
             strTag = strReturn.Substring(lStart, lEnd - lStart - 1)
             Dim cnt As Integer
             strField = strTag.Replace("Field", "")
-            ' The leading "0" lets an empty remainder parse as zero; any other remainder must be
-            ' digits for CInt. Field numbers are 1-based, so Field2 reads arFields(1).
-            cnt = CInt("0" & strField)
+            ' The leading "0" lets an empty remainder parse as zero; a remainder that is not a
+            ' number gives zero too. Field numbers are 1-based, so Field2 reads arFields(1).
+            Integer.TryParse("0" & strField, cnt)
             strValue = ""
             If frmMain.arFields Is Nothing Then
                 strValue = ""
@@ -222,7 +228,7 @@ Public Class frmLayout
             ' start of the string.
             strReturn = strReturn.Replace("[" & strTag & "]", strValue)
             lStart = InStr(strReturn, "[")
-            lEnd = InStr(strReturn, "]")
+            lEnd = InStr(lStart + 1, strReturn, "]")
         End While
         Return strReturn
     End Function

@@ -93,6 +93,11 @@ Public Class CaptureTests
                    main.DataStart = "{"
                    main.DataEnd = "}"
                    Assert.Equal("ab/c///", capture("{a#b+ c" & vbTab & " }"))
+
+                   label.Tag = "[Name] [Field2]"
+                   Assert.Equal(" r", capture("{q+r}"))
+                   label.Tag = "1] [Field1]"
+                   Assert.Equal("1] s", capture("{s+t}"))
                End Sub)
     End Sub
 
