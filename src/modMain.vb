@@ -34,8 +34,8 @@ Module modMain
             If Not gAppPath.EndsWith(Path.DirectorySeparatorChar) Then gAppPath += Path.DirectorySeparatorChar
             LoadXMLConfig()
             gLayout2Open = myConfig("Layout")
-            If gCurrLayout <> "" Then
-                If Not File.Exists(gAppPath & gCurrLayout & ".layout") Then gLayout2Open = ""
+            If gLayout2Open <> "" Then
+                If Not File.Exists(gAppPath & "Layouts\" & gLayout2Open & ".layout") Then gLayout2Open = ""
             End If
             gOpenMode = myConfig("OpenMode")
 
@@ -156,9 +156,9 @@ Module modMain
     End Function
 
     Public Function Font2String(ByVal Input As Font) As String
-        ' Writes "family,size,style". FontFromString splits on the commas and parses style as an
-        ' integer.
-        Font2String = Input.FontFamily.Name & "," & Input.Size & "," & Input.Style
+        ' Writes "family,size,style", the size with a decimal point whatever the culture.
+        ' FontFromString splits on the commas and parses style as an integer.
+        Font2String = Input.FontFamily.Name & "," & Input.Size.ToString(Globalization.CultureInfo.InvariantCulture) & "," & Input.Style
     End Function
 
     Public Function Color2String(ByVal Input As Color) As String
@@ -175,15 +175,16 @@ Module modMain
 
     Public Function PointFromString(ByVal Input As String) As Point
         Dim converter As [TypeConverter] = TypeDescriptor.GetConverter(GetType(Point))
-        ' Parses the PointConverter text form, for example "10, 20".
-        Return CType(converter.ConvertFromString(Input), Point)
+        ' Parses the PointConverter text form, for example "10, 20", with a comma between the two
+        ' whatever the culture, as the layout is saved.
+        Return CType(converter.ConvertFromInvariantString(Input), Point)
     End Function
 
     Public Function FontFromString(ByVal Input As String) As Font
         Dim strVal() As String
         strVal = Input.Split(","c)
         ' "Arial,12,1" gives Arial 12pt Bold. Fewer than three parts throws.
-        FontFromString = New Font(strVal(0), CSng(strVal(1)), CType(Integer.Parse(strVal(2)), FontStyle))
+        FontFromString = New Font(strVal(0), Single.Parse(strVal(1), Globalization.CultureInfo.InvariantCulture), CType(Integer.Parse(strVal(2)), FontStyle))
 
     End Function
 

@@ -25,7 +25,7 @@ Public Class LayoutFileTests
         AddImage()
         Dim label As Label = form.Controls.OfType(Of Label).First()
         label.Tag = text
-        label.Font = New Font("DejaVu Serif", 12, FontStyle.Italic)
+        label.Font = New Font("DejaVu Serif", 8.25F, FontStyle.Italic)
         label.ForeColor = Color.FromArgb(200, 30, 40)
         label.BackColor = Color.White
         label.TextAlign = ContentAlignment.MiddleRight
@@ -40,6 +40,8 @@ Public Class LayoutFileTests
     <Fact>
     Sub SavedLayoutReopensIdenticalWithEveryElementOnBothFaces()
         UI.Run(Sub()
+                   ' A culture whose decimal mark is a comma, and whose list separator is not.
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
                    Dim main As frmMain = StartWithLayout("Round")
                    main.cmdNewPage.PerformClick()
                    Fill("Front", "Name [Field1]")

@@ -26,11 +26,13 @@ Friend Module UI
         Dim failure As Exception = Nothing
         Using done As New ManualResetEventSlim
             Jobs.Add(Sub()
+                         Dim culture As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
                          Try
                              body()
                          Catch ex As Exception
                              failure = ex
                          Finally
+                             Thread.CurrentThread.CurrentCulture = culture
                              done.Set()
                          End Try
                      End Sub)
