@@ -45,7 +45,14 @@ Public Class frmImageProp
         OpenFileDialog1.FileName = "Image"
         OpenFileDialog1.Title = "Open File"
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            PictureBox1.Image = Image.FromFile(OpenFileDialog1.FileName)
+            ' A copy lets the file go at once; a file that is no picture loads nothing.
+            Try
+                Using bmFile As New Bitmap(OpenFileDialog1.FileName)
+                    PictureBox1.Image = New Bitmap(bmFile)
+                End Using
+            Catch ex As Exception
+                MsgBox("Load image failed. ")
+            End Try
         End If
     End Sub
 

@@ -85,18 +85,18 @@ Public Class frmPic
       pnlImage.Top = (Me.Height - pnlImage.Height) / 3
       pnlImage.Left = (Me.Width - pnlImage.Width) / 2
 
+      dsCam.XMLPath = gAppPath & "Equipment.lst"
+      dsCam.LoadXML("Equipment", True)
+
+      LoadDeviceList()
+      If cboDevices.Items.Count > 0 Then
+         btnPreview.Enabled = True
+         cboDevices.SelectedIndex = 0
+      End If
+
       ' A camera passed in before showing is taken as already started and connected, so CamSnap
       ' skips start, enumerate and connect.
       If camera Is Nothing Then
-         dsCam.XMLPath = gAppPath & "Equipment.lst"
-         dsCam.LoadXML("Equipment", True)
-
-         LoadDeviceList()
-         If cboDevices.Items.Count > 0 Then
-            btnPreview.Enabled = True
-            cboDevices.SelectedIndex = 0
-         End If
-
          camera = New RDC.CameraSDK.Camera
          AddHandler camera.Connected, AddressOf camera_Connected
          AddHandler camera.ConnectionFailed, AddressOf camera_ConnectionFailed
@@ -130,7 +130,12 @@ Public Class frmPic
          If DialogResult.OK = openFileDialog1.ShowDialog Then
             ' Copying into a new Bitmap lets the file-backed one be disposed at once, which
             ' releases the lock GDI+ holds on the file.
-            bTemp = New System.Drawing.Bitmap(openFileDialog1.FileName)
+            Try
+               bTemp = New System.Drawing.Bitmap(openFileDialog1.FileName)
+            Catch ex As Exception
+               MsgBox("Load image failed. ")
+               Exit Sub
+            End Try
             picCam.Image = New Bitmap(bTemp)
             bTemp.Dispose()
             picCam.SizeMode = PictureBoxSizeMode.AutoSize
@@ -147,7 +152,7 @@ Public Class frmPic
          If CamSnap() = True Then
 
             '=====General code for snap picture every time ===================================
-            If FileIO.FileSystem.GetFileInfo(strTempFile).Length = 0 Then
+            If Dir$(strTempFile) = "" OrElse FileIO.FileSystem.GetFileInfo(strTempFile).Length = 0 Then
                MsgBox(strTempFile, , "Snap picture failed. Code 01")
             Else
                bTemp = New System.Drawing.Bitmap(strTempFile)
@@ -252,6 +257,8 @@ Public Class frmPic
          Dim g As Graphics = Graphics.FromImage(newBmp)
 
          g.DrawImage(bmCrop, 0, 0, cropRect, GraphicsUnit.Pixel)
+         g.Dispose()
+         bmCrop.Dispose()
 
          imgTemp.Image = newBmp
          Return True
@@ -334,7 +341,7 @@ Public Class frmPic
          Try
             camera.AsyncRelease(getTempFileName)
             ' Polls up to 21 times, one second each, until the file reaches 500000 bytes. It
-            ' returns True even on timeout, and the caller checks for a zero-length file.
+            ' returns True even on timeout, and the caller checks for a missing or empty file.
             For i As Integer = 0 To 20 Step 1
                If Dir$(strTempFile) = "" Then
                   doWait(1)

@@ -36,6 +36,21 @@ Public Class CameraTests
                    main.cmdCamProp.PerformClick()
                    Assert.Same(photo, slot.Image)
                    Assert.True(main.Enabled)
+
+                   Dim seen As New List(Of String)
+                   Dim preview As Image = Nothing
+                   WhenShown("frmPic", Sub(f)
+                                           Dim dialog As frmPic = f
+                                           dialog.cboDevices.SelectedItem = "From file..."
+                                           PickFile(NotAPicture())
+                                           Answer("OK", seen)
+                                           dialog.btnPreview.PerformClick()
+                                           preview = dialog.picCam.Image
+                                           dialog.btnCancel.PerformClick()
+                                       End Sub)
+                   main.cmdCamProp.PerformClick()
+                   Assert.Equal({"Load image failed. "}, seen)
+                   Assert.Null(preview)
                End Sub)
     End Sub
 End Class

@@ -253,6 +253,20 @@ Public Class DesignTests
                                              End Sub)
                    main.cmdImageProp.PerformClick()
                    Assert.Null(element.Image)
+
+                   Dim seen As New List(Of String)
+                   picture.Save(IO.Path.Combine(AppDir, "Picture.png"))
+                   WhenShown("frmImageProp", Sub(f)
+                                                 PickFile(NotAPicture())
+                                                 Answer("OK", seen)
+                                                 CType(f, frmImageProp).btnLoadImage.PerformClick()
+                                                 PickFile(IO.Path.Combine(AppDir, "Picture.png"))
+                                                 CType(f, frmImageProp).btnLoadImage.PerformClick()
+                                                 CType(f, frmImageProp).btnApply.PerformClick()
+                                             End Sub)
+                   main.cmdImageProp.PerformClick()
+                   Assert.Equal({"Load image failed. "}, seen)
+                   Assert.Equal(New Size(40, 20), element.Image.Size)
                End Sub)
     End Sub
 
@@ -282,6 +296,17 @@ Public Class DesignTests
                                                 CType(f, frmFaceProp).btnApply.PerformClick()
                                             End Sub)
                    main.cmdFaceProp.PerformClick()
+                   Assert.Null(gFormFront.BackgroundImage)
+
+                   Dim seen As New List(Of String)
+                   WhenShown("frmFaceProp", Sub(f)
+                                                PickFile(NotAPicture())
+                                                Answer("OK", seen)
+                                                CType(f, frmFaceProp).btnImageSelect.PerformClick()
+                                                CType(f, frmFaceProp).btnApply.PerformClick()
+                                            End Sub)
+                   main.cmdFaceProp.PerformClick()
+                   Assert.Equal({"Load image failed. "}, seen)
                    Assert.Null(gFormFront.BackgroundImage)
                End Sub)
     End Sub

@@ -108,6 +108,22 @@ Friend Module UI
                                     End Sub)
     End Sub
 
+    ''' <summary>Picks the file at this full path in the next file dialog shown.</summary>
+    Sub PickFile(ByVal file As String)
+        WhenShown("DialogForm", Sub(box)
+                                    Const hidden As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                                    Dim dialog As Object = box.GetType.GetField("owner", hidden).GetValue(box)
+                                    CType(GetType(FileDialog).GetField("fileNameComboBox", hidden).GetValue(dialog), ComboBox).Text = file
+                                    CType(GetType(FileDialog).GetField("openSaveButton", hidden).GetValue(dialog), Button).PerformClick()
+                                End Sub)
+    End Sub
+
+    ''' <summary>A file that the All Files filter lets through but that holds no picture.</summary>
+    Function NotAPicture() As String
+        File.WriteAllText(Path.Combine(AppDir, "NotAPicture.txt"), "no picture")
+        Return Path.Combine(AppDir, "NotAPicture.txt")
+    End Function
+
     ''' <summary>Raises an event on a control as the window system would, through its On... method.</summary>
     Sub Raise(ByVal target As Control, ByVal handler As String, ByVal args As EventArgs)
         GetType(Control).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, {args})
