@@ -64,10 +64,10 @@ Friend Class frmInput
     End Sub
     Private Sub txtInput_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtInput.TextChanged
         ' Clearing the box puts the hint back, and that assignment re-enters this handler, which
-        ' greys it.
+        ' greys it. With no hint there is nothing to grey.
         If txtInput.Text = "" And Not strCaption = "" Then
             txtInput.Text = strCaption
-        ElseIf txtInput.Text = strCaption Then
+        ElseIf txtInput.Text = strCaption And Not strCaption = "" Then
             txtInput.ForeColor = Color.Gray
         Else
             ' The first keystroke over the hint leaves hint plus the new character; removing the

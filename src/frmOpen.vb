@@ -30,7 +30,7 @@ Public Class frmOpen
             ' Keeps only the file name after the last separator.
             strLayout = Path.GetFileName(strFile)
 
-            lstLayout.Items.Add(strLayout.Replace(".layout", ""))
+            lstLayout.Items.Add(Path.GetFileNameWithoutExtension(strLayout))
 
         Next
 
