@@ -22,7 +22,7 @@ Module modPrint
 
     Friend WithEvents PrintDoc1 As PrintDocument
 
-    Declare Function ExtTextOut Lib "gdi32" Alias "ExtTextOutA" (ByVal hDC As Integer, ByVal x As Integer, ByVal y As Integer, ByVal wOptions As Integer, ByRef lpRect As RECT, ByVal lpString As String, ByVal nCount As Integer, ByRef lpDX As Integer) As Integer
+    Declare Function ExtTextOut Lib "gdi32" Alias "ExtTextOutA" (ByVal hDC As Integer, ByVal x As Integer, ByVal y As Integer, ByVal wOptions As Integer, ByRef lpRect As RECT, ByVal lpString As String, ByVal nCount As Integer, ByVal lpDX As IntPtr) As Integer
     <DllImport("Gdi32.dll")> Public Function SelectObject(ByVal hdc As IntPtr, ByVal hObject As IntPtr) As IntPtr
     End Function
     Private Declare Function CreateFontIndirect Lib "gdi32" Alias "CreateFontIndirectA" (ByRef lpLogFont As LOGFONT) As Integer
@@ -44,7 +44,7 @@ Module modPrint
         Dim lfClipPrecision As Byte
         Dim lfQuality As Byte
         Dim lfPitchAndFamily As Byte
-        Dim lfFaceName() As Char
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=32)> Dim lfFaceName As String
     End Structure
 
     Public Structure RECT
@@ -66,6 +66,7 @@ Module modPrint
             ' A back face means the job prints two pages.
             bFaceOnly = Not frmMain.BackFace
 
+            If PrintDoc1 IsNot Nothing Then PrintDoc1.Dispose()
             PrintDoc1 = New PrintDocument
             PrintDoc1.DocumentName = "PrintCard"
             ' Only an installed name is set: Mono throws on any other instead of leaving the
@@ -150,21 +151,25 @@ Module modPrint
                         hFont = SelectObject(hdc, font)
 
                         If gMagneticStripe.Track1.Length > 0 Then
-                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track1, gMagneticStripe.Track1.Length, 0)
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track1, gMagneticStripe.Track1.Length, IntPtr.Zero)
                         End If
 
                         If gMagneticStripe.Track2.Length > 0 Then
                             lf2.lfFaceName = "Track 2 - Magnetic stripe"
                             font = CreateFontIndirect(lf2)
                             ptrFontTrack = SelectObject(hdc, font)
-                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track2, gMagneticStripe.Track2.Length, 0)
+                            ' The track font selected before is done with.
+                            DeleteObject(CInt(ptrFontTrack))
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track2, gMagneticStripe.Track2.Length, IntPtr.Zero)
                         End If
 
                         If gMagneticStripe.Track3.Length > 0 Then
                             lf2.lfFaceName = "Track 3 - Magnetic stripe"
                             font = CreateFontIndirect(lf2)
                             ptrFontTrack = SelectObject(hdc, font)
-                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track3, gMagneticStripe.Track3.Length, 0)
+                            ' The track font selected before is done with.
+                            DeleteObject(CInt(ptrFontTrack))
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, gMagneticStripe.Track3, gMagneticStripe.Track3.Length, IntPtr.Zero)
                         End If
 
                         r1 = CInt(SelectObject(hdc, hFont))
@@ -190,13 +195,13 @@ Module modPrint
                         If gMagneticStripe.Track1.Length > 0 Then
                             ' MagSentinel, called above, must run first, because it fills m_MagCode
                             ' for each non-empty track.
-                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track1, m_MagCode.Track1.Length, 0)
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track1, m_MagCode.Track1.Length, IntPtr.Zero)
                         End If
                         If gMagneticStripe.Track2.Length > 0 Then
-                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track2, m_MagCode.Track2.Length, 0)
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track2, m_MagCode.Track2.Length, IntPtr.Zero)
                         End If
                         If gMagneticStripe.Track3.Length > 0 Then
-                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track3, m_MagCode.Track3.Length, 0)
+                            ExtTextOut(hdc, 10, 10, 2, rcEmpty, m_MagCode.Track3, m_MagCode.Track3.Length, IntPtr.Zero)
                         End If
                     Finally
                         e.Graphics.ReleaseHdc(hdc)
@@ -206,6 +211,11 @@ Module modPrint
             e.HasMorePages = False
 
         Catch ex As Exception
+            ' A card with track data is out without its stripe: whoever prints it is told.
+            If gMagneticStripe.Track1 & gMagneticStripe.Track2 & gMagneticStripe.Track3 <> "" Then
+                ErrorLog("PrintPage !" & ex.Message)
+                MsgBox("Encode magnetic stripe failed. " & ex.Message)
+            End If
         End Try
 
     End Sub
@@ -264,16 +274,17 @@ Module modPrint
                 ' takes a text rectangle in 1/100 inch as if it were in points, and clips the text away.
                 rect = New RectangleF(l * 0.72F, t * 0.72F, w * 0.72F, h * 0.72F)
 
+                brush.Dispose()
                 brush = New SolidBrush(lbl.ForeColor)
 
                 Dim frmt As New StringFormat
 
-                ' Only the three Middle alignments are mapped. Any other TextAlign keeps the
-                ' StringFormat default, which is Near.
+                ' Only the three Middle alignments are mapped, centred up and down as on screen. Any
+                ' other TextAlign keeps the StringFormat default, which is Near.
                 Select Case lbl.TextAlign
-                    Case ContentAlignment.MiddleCenter : frmt.Alignment = StringAlignment.Center
-                    Case ContentAlignment.MiddleLeft : frmt.Alignment = StringAlignment.Near
-                    Case ContentAlignment.MiddleRight : frmt.Alignment = StringAlignment.Far
+                    Case ContentAlignment.MiddleCenter : frmt.Alignment = StringAlignment.Center : frmt.LineAlignment = StringAlignment.Center
+                    Case ContentAlignment.MiddleLeft : frmt.Alignment = StringAlignment.Near : frmt.LineAlignment = StringAlignment.Center
+                    Case ContentAlignment.MiddleRight : frmt.Alignment = StringAlignment.Far : frmt.LineAlignment = StringAlignment.Center
                 End Select
 
                 gr.PageUnit = GraphicsUnit.Point

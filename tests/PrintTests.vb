@@ -114,14 +114,18 @@ Public Class PrintTests
                    main.MagTrack2 = "[Field2]"
                    AddText()
                    gFormFront.Controls("Text1").Tag = "[Field1]"
+                   ' Nothing here can encode a stripe (no gdi32), and whoever prints is told so.
+                   Dim seen As New List(Of String)
                    For Each brand As String In {"Zebra", "NBS", "Zebra"}
                        main.IDPrinterBrand = brand
                        main.txtCapture.Text = "<" & brand & "+1234>"
+                       Answer("OK", seen)
                        Dim pdf As String = PrintedPdf(Sub() main.cmdPrint.PerformClick())
                        GC.Collect()
                        GC.WaitForPendingFinalizers()
                        Assert.Contains(brand, Output("pdftotext", """" & pdf & """ -"))
                    Next
+                   Assert.Equal(3, seen.Where(Function(m) m.StartsWith("Encode magnetic stripe failed.")).Count())
                End Sub)
     End Sub
 
