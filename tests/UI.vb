@@ -113,6 +113,9 @@ Friend Module UI
         WhenShown("DialogForm", Sub(box)
                                     Const hidden As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
                                     Dim dialog As Object = box.GetType.GetField("owner", hidden).GetValue(box)
+                                    ' Mono makes the folder's picture thumbnails on a thread that waits for this
+                                    ' one, and closing the dialog while it works hangs both: let it finish first.
+                                    PumpUntil(Function() False, 1)
                                     CType(GetType(FileDialog).GetField("fileNameComboBox", hidden).GetValue(dialog), ComboBox).Text = file
                                     CType(GetType(FileDialog).GetField("openSaveButton", hidden).GetValue(dialog), Button).PerformClick()
                                 End Sub)
