@@ -293,7 +293,9 @@ Public Class frmMain
                 System.Array.Clear(strBuffer, 0, strBuffer.Length)
                 System.Windows.Forms.Application.DoEvents()
                 TCPClient.Close()
-                TCPListener.Stop()
+                ' The listener stays open between records, so a sender that connects meanwhile waits
+                ' its turn instead of being refused.
+                If Not Listening Then TCPListener.Stop()
 
             End While
         Catch sockEx As SocketException
