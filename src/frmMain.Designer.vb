@@ -38,7 +38,7 @@ Partial Class frmMain
         Me.cmdDeletePage = New System.Windows.Forms.ToolStripMenuItem
         Me.s1 = New System.Windows.Forms.ToolStripSeparator
         Me.cmdPrint = New System.Windows.Forms.ToolStripMenuItem
-        Me.cmd467467 = New System.Windows.Forms.ToolStripSeparator
+        Me.s2 = New System.Windows.Forms.ToolStripSeparator
         Me.cmdHide = New System.Windows.Forms.ToolStripMenuItem
         Me.cmdEnable = New System.Windows.Forms.ToolStripMenuItem
         Me.cmdAutoPrint = New System.Windows.Forms.ToolStripMenuItem
@@ -93,7 +93,7 @@ Partial Class frmMain
         '
         'mnuFile
         '
-        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNew, Me.mnuOpen, Me.cmdSave, Me.cmdSaveAs, Me.mnuDelete, Me.s1, Me.cmdPrint, Me.cmd467467, Me.cmdHide, Me.cmdEnable, Me.cmdAutoPrint, Me.cmdViewRaw})
+        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNew, Me.mnuOpen, Me.cmdSave, Me.cmdSaveAs, Me.mnuDelete, Me.s1, Me.cmdPrint, Me.s2, Me.cmdHide, Me.cmdEnable, Me.cmdAutoPrint, Me.cmdViewRaw})
         Me.mnuFile.MergeAction = System.Windows.Forms.MergeAction.Remove
         Me.mnuFile.Name = "mnuFile"
         Me.mnuFile.Size = New System.Drawing.Size(35, 21)
@@ -163,10 +163,10 @@ Partial Class frmMain
         Me.cmdPrint.Size = New System.Drawing.Size(221, 22)
         Me.cmdPrint.Text = "Print ..."
         '
-        'cmd467467
+        's2
         '
-        Me.cmd467467.Name = "cmd467467"
-        Me.cmd467467.Size = New System.Drawing.Size(218, 6)
+        Me.s2.Name = "s2"
+        Me.s2.Size = New System.Drawing.Size(218, 6)
         '
         'cmdHide
         '
@@ -422,7 +422,7 @@ Partial Class frmMain
     Public WithEvents cmdDeletePage As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents s1 As System.Windows.Forms.ToolStripSeparator
     Public WithEvents cmdPrint As System.Windows.Forms.ToolStripMenuItem
-    Public WithEvents cmd467467 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents s2 As System.Windows.Forms.ToolStripSeparator
     Public WithEvents cmdHide As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents cmdEnable As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip

@@ -2,7 +2,7 @@ Public Class frmTextProp
     Private frmTemp As frmLayout
     Private lblTemp As Label
     Dim bLoading As Boolean = False
-    Private Sub frmFaceProp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTextProp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' bLoading keeps the change handlers from acting while the controls are filled from the
         ' label.
         bLoading = True
