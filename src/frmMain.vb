@@ -30,7 +30,7 @@ Public Class frmMain
 
     ' Runs on closing (Quit, or Application.Exit on a restart) rather than on Disposed: by then the
     ' default instance that SaveXMLConfig reads may already count as disposed and be made anew.
-    Private Sub frmMain_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosing
+    Private Sub frmMain_FormClosing(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosing
         Try
             SaveXMLConfig()
             StopListening()
@@ -427,7 +427,7 @@ Public Class frmMain
         Dim i As Integer
         Try
             For i = 0 To arSplit.Length - 1
-                iCount += CInt(CStr(0) & arSplit(i))
+                iCount += CInt("0" & arSplit(i))
                 If iCount >= strInput.Length Then Exit For
                 strTmp = strTmp.Insert(iCount + i, "|")
             Next
