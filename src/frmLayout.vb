@@ -115,16 +115,11 @@ Public Class frmLayout
         ' Labels and picture boxes record their own name; any other sender leaves its type name,
         ' which the Properties menu matches by Contains "Text" or "Image".
         gFocusObject = sender.GetType.Name
-        Dim MyObject As Object
         Select Case sender.GetType.Name
             Case "Label"
-                MyObject = New TextBox
-                MyObject = sender
-                gFocusObject = MyObject.name
+                gFocusObject = sender.Name
             Case "PictureBox"
-                MyObject = New PictureBox
-                MyObject = sender
-                gFocusObject = MyObject.name
+                gFocusObject = sender.Name
         End Select
     End Sub
     Private bmpBGND As Bitmap
@@ -172,9 +167,7 @@ Public Class frmLayout
             ' Text layers keep their template in Tag, so rendering can be repeated against new
             ' record data without losing the placeholders.
             If Ctrl.Name.Contains("Text") Then
-                Dim lb As New Label
-                lb = Ctrl
-                lb.Text = renderText(lb.Tag)
+                Ctrl.Text = renderText(Ctrl.Tag)
             End If
         Next
         ' Only the front face fills the magnetic stripe, and each track is cut to a fixed maximum

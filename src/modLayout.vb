@@ -95,17 +95,11 @@ Module modLayout
                     ' controls and any other prefix are not saved.
                     Select Case Left(cControl.Name, 4)
                         Case "Text"
-                            Dim txt As New Label
-                            txt = cControl
-                            SaveTextControl("Front.Text.", txt)
+                            SaveTextControl("Front.Text.", cControl)
                         Case "Imag"
-                            Dim img As New PictureBox
-                            img = cControl
-                            SaveImageControl("Front.Imag.", img)
+                            SaveImageControl("Front.Imag.", cControl)
                         Case "Cami"
-                            Dim cam As New PictureBox
-                            cam = cControl
-                            SaveCamControl("Front.Cami.", cam)
+                            SaveCamControl("Front.Cami.", cControl)
 
                     End Select
                 End If
@@ -125,17 +119,11 @@ Module modLayout
                     If cControl.Name <> "" Then
                         Select Case Left(cControl.Name, 4)
                             Case "Text"
-                                Dim txt As New Label
-                                txt = cControl
-                                SaveTextControl("Back.Text.", txt)
+                                SaveTextControl("Back.Text.", cControl)
                             Case "Imag"
-                                Dim img As New PictureBox
-                                img = cControl
-                                SaveImageControl("Back.Imag.", img)
+                                SaveImageControl("Back.Imag.", cControl)
                             Case "Cami"
-                                Dim cam As New PictureBox
-                                cam = cControl
-                                SaveCamControl("Back.Cami.", cam)
+                                SaveCamControl("Back.Cami.", cControl)
                         End Select
                     End If
                 Next

@@ -255,7 +255,7 @@ Module modPrint
                 Dim brush As Brush
                 Dim rect As RectangleF
 
-                Dim lbl As New Label
+                Dim lbl As Label
 
                 lbl = DirectCast(ctl, Label)
 
